@@ -142,6 +142,7 @@ Partial Class Index
         Me.pageHeader1.CancelButton = True
         Me.pageHeader1.CloseSize = 30
         Me.pageHeader1.Controls.Add(Me.closeButton)
+        Me.pageHeader1.Controls.Add(Me.Button4)
         Me.pageHeader1.DividerShow = True
         Me.pageHeader1.Dock = System.Windows.Forms.DockStyle.Top
         Me.pageHeader1.Location = New System.Drawing.Point(0, 0)
