@@ -144,9 +144,9 @@ Public Class Index
     Private Sub ReshLists()
 
 
-        ' When Connects is empty the list keeps the entries it last showed.
+        ' The list is cleared first, so it empties once the last client disconnects.
+        Me.ListBox1.Items.Clear()
         If WebSocketHandler.Connects.Count > 0 Then
-            Me.ListBox1.Items.Clear()
             For Each client As String In WebSocketHandler.Connects
                 Me.ListBox1.Items.Add(client)
             Next
