@@ -94,7 +94,6 @@ Public Class Index
 
         Dim webUrl As String = "http://" & ChoseIp.ToString & ":" & webport & "/remote.html?ip=" & ChoseIp.ToString & "&port=44886&rand=" &
                                    Now.Millisecond
-        Dim webUrlEncode As String = "https://api.pwmqr.com/qrcode/create/?url=" & HttpUtility.UrlEncode(webUrl)
         HttpServer.Start(webport)
         WebSocketHandler.Start(Me)
         Me.PictureBox1.Image = QR.MakeImage(webUrl)
