@@ -23,7 +23,6 @@ Public Class WebSocketHandler
     Public Shared Sub Stops(form As Index)
         If server IsNot Nothing Then server.Stop()
         server = Nothing
-        Connects.Clear()
         form.ListBox1.Items.Clear()
     End Sub
 

@@ -25,6 +25,7 @@ Public Class IndexTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        WebSocketHandler.Connects.Clear()
         HttpServer.Stops()
         WebSocketHandler.Stops(form)
         form.Dispose()
